@@ -1,0 +1,32 @@
+Imports AutoTorrensModule.Domain.TypeDefinition
+Namespace Domain
+Public Class TorrensFilterEventArgs
+    Inherits EventArgs
+
+
+#Region " Attributes "
+
+    ''' <summary>
+    ''' Public field: handlers can replace the filter after the event is raised.
+    ''' </summary>
+    Public Parameters As Filter
+
+#End Region ' Attributes
+
+#Region " Construction "
+
+    Public Sub New(ByVal parameters As Filter)
+        Me.Parameters = parameters
+    End Sub
+
+    ''' <summary>
+    ''' The filter built here always gets an empty description.
+    ''' </summary>
+    Public Sub New(ByVal filterType As TorrensFilterType, ByVal filterDescText As String)
+        Me.Parameters = New Filter(filterType, String.Empty)
+    End Sub
+
+#End Region ' Construction
+
+End Class
+End Namespace
