@@ -39,6 +39,20 @@ Namespace DataAccess
             Return CreatedTorrens()
         End Function
 
+        ''' <summary>
+        ''' The certificates dated within the filter's StartDate and EndDate, or the one whose Id is
+        ''' the filter's ID.
+        ''' </summary>
+        Public Overrides Function GetAllFiltered(ByVal filter As IFilter) As IEnumerable(Of ITorrensCertificate)
+            If filter(TypeDefinition.ParameterType.ID) IsNot Nothing Then
+                Dim id As Integer = CInt(filter(TypeDefinition.ParameterType.ID))
+                Return GetAll().Where(Function(t) t.Id = id).ToList()
+            End If
+            Dim startDate As Date = filter(TypeDefinition.ParameterType.StartDate)
+            Dim endDate As Date = filter(TypeDefinition.ParameterType.EndDate)
+            Return GetAll().Where(Function(t) t.CertificateDate.Date >= startDate.Date AndAlso t.CertificateDate.Date <= endDate.Date).ToList()
+        End Function
+
 #End Region
 
 #Region "Get Single"
@@ -110,6 +124,23 @@ Namespace DataAccess
             Return True
         End Function
 
+        Public Overrides Function IsCertificateNumberUsed(ByVal number As String) As Boolean
+            Return CreatedTorrens.Exists(Function(t) t.Number = number)
+        End Function
+
+        ''' <summary>
+        ''' A number that another certificate holds is refused; otherwise the certificate, which
+        ''' carries the number, is stored again.
+        ''' </summary>
+        Protected Overrides Function SaveTorrensNumber(ByVal criteria As CertificateStorageCriteria) As Boolean
+            Dim certificate As ITorrensCertificate = criteria.TorrensCertificate
+            If CreatedTorrens.Exists(Function(t) t.Id <> certificate.Id AndAlso t.Number = certificate.Number) Then
+                Return False
+            End If
+            CreatedTorrens(CreatedTorrens.FindIndex(Function(t) t.Id = certificate.Id)) = certificate
+            Return True
+        End Function
+
 #End Region
 
 #Region "Private - required files"
@@ -178,9 +209,6 @@ Namespace DataAccess
             Return Nothing
         End Function
 
-        Public Overrides Function IsCertificateNumberUsed(ByVal number As String) As Boolean
-            Return False
-        End Function
 
 
         Public Overrides Function GetTorrensNumber(ByVal id As Integer) As String
@@ -191,9 +219,6 @@ Namespace DataAccess
             Return False
         End Function
 
-        Protected Overrides Function SaveTorrensNumber(ByVal criteria As CertificateStorageCriteria) As Boolean
-            Return False
-        End Function
 
         Public Overrides Sub CascadeDelete(certificate As ITorrensCertificate)
             ' Do Nothing

@@ -52,7 +52,7 @@ Namespace Domain
         Public Sub New(ByVal torrensCertificate As ITorrensCertificate,
                        ByVal typeOfSave As TorrensSaveType)
             ' Both arguments are required, and a NotSet save type is rejected.
-            If torrensCertificate Is Nothing Then Throw New ArgumentNullException("The Torrens Certificate is null.")
+            If torrensCertificate Is Nothing Then Throw New ArgumentNullException("torrensCertificate", "The Torrens Certificate is null.")
             If typeOfSave = TorrensSaveType.NotSet Then Throw New InvalidConstraintException("Type of Save must be assigned a value.")
             _torrensCertificate = torrensCertificate
             _saveType = typeOfSave

@@ -66,7 +66,7 @@ Public Class State
         End Set
     End Property
 
-    Public Property Id() As Integer Implements IValidator.Id
+    Public Property Id() As Integer
         Get
             Return _stateID
         End Get

@@ -4,7 +4,7 @@ Namespace Domain
 ''' </summary>
 <Serializable()> _
 Public Class User
-    Implements IValidator
+    Implements IValidator, IUser
 
     Private _userID As Integer
     Private _fullName As String
@@ -28,7 +28,7 @@ Public Class User
 
 #End Region
 
-    Public Property Id() As Integer Implements IValidator.Id
+    Public Property Id() As Integer Implements IUser.UserID
         Get
             Return _userID
         End Get

@@ -2,7 +2,7 @@
 ''' Each provider is built once and then reused, so a setting changed later has no effect on a
 ''' provider already created.
 ''' </summary>
-Public Class DataController
+Public Class Repository
     Private Shared _torrensInstance As DataAccess.ATorrensCertificatesProvider = Nothing
     Private Shared _validationInstance As DataAccess.AValidationProvider = Nothing
     Private Shared _memorialInstance As DataAccess.ATorrensMemorialProvider = Nothing

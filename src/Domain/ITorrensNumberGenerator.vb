@@ -1,0 +1,5 @@
+Namespace Domain
+Public Interface ITorrensNumberGenerator
+    Function GetNumber() As String
+End Interface
+End Namespace
