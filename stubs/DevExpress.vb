@@ -314,7 +314,7 @@ Namespace DevExpress.XtraEditors
 
         ''' <summary>
         ''' Replaces the shown buttons with one per editor button, in collection order.
-        ''' Right-docked controls added later sit further left, so they are added last first.
+        ''' Right-docked controls added later are docked first, at the right edge, so the last button sits rightmost.
         ''' </summary>
         Private Sub ButtonsCollectionChanged(sender As Object, e As EventArgs)
             For Each shown As Button In _buttonControls
@@ -328,8 +328,8 @@ Namespace DevExpress.XtraEditors
                 AddHandler shown.Click, AddressOf ShownButtonClick
                 _buttonControls.Add(shown)
             Next
-            For index As Integer = _buttonControls.Count - 1 To 0 Step -1
-                Me.Controls.Add(_buttonControls(index))
+            For Each shown As Button In _buttonControls
+                Me.Controls.Add(shown)
             Next
             _textBox.BringToFront()
         End Sub

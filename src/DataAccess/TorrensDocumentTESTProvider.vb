@@ -125,7 +125,7 @@ Namespace DataAccess
                                        GetString(reader, reader.GetOrdinal("InstrumentType")), _
                                        GetString(reader, reader.GetOrdinal("Book")), _
                                        GetString(reader, reader.GetOrdinal("Page")), _
-                                       GetNullableDecimal(reader, reader.GetOrdinal("")), GetString(reader, reader.GetOrdinal("VolCert")))
+                                       GetNullableDecimal(reader, reader.GetOrdinal("Consideration")), GetString(reader, reader.GetOrdinal("VolCert")))
             Return result
         End Function
 

@@ -194,8 +194,8 @@ Public Class TorrensFormattedNumberGenerator
     ''' <remarks></remarks>
     Public Function ReplaceTag(ByVal source As String, ByVal tag As String, ByVal value As String) As String
 
-        ' Finds the first run of digits in a matched tag, used as the zero-pad width.
-        Dim numberExpression As Text.RegularExpressions.Regex = New Regex("(\d+)")
+        ' Finds the digits after the colon in a matched tag, used as the zero-pad width.
+        Dim numberExpression As Text.RegularExpressions.Regex = New Regex(":(\d+)")
 
         ' Convert tag to just the value (ex. from [inc] to inc + to RegExp)
         Dim plainTag As String = tag.Replace("[", "")
@@ -214,7 +214,7 @@ Public Class TorrensFormattedNumberGenerator
             Dim entryVal As String = entry.Value
             Dim matchedString As String = entryVal
             ' Val of an empty match gives 0, so a tag without a width is inserted unpadded.
-            Dim length As Integer = Val(numberExpression.Match(entryVal).Value)
+            Dim length As Integer = Val(numberExpression.Match(entryVal).Groups(1).Value)
             Dim replaceValue As String
 
             If length > 0 Then

@@ -20,9 +20,12 @@ Public Class TorrensSearchCriteria
 
     Private _dateTo As DateTime? = Nothing
     ''' <summary>
-    ''' DateTo can be set from outside this class but not read.
+    ''' DateTo, the last day of the range, starts as Nothing.
     ''' </summary>
-    Public WriteOnly Property DateTo As DateTime?
+    Public Property DateTo As DateTime?
+        Get
+            Return _dateTo
+        End Get
         Set(value As DateTime?)
             _dateTo = value
         End Set
