@@ -53,7 +53,7 @@ Public Class ExampleForm
 
     Public Sub New()
         Text = "Auto Torrens example"
-        Size = New Size(1400, 480)
+        Size = New Size(1280, 480)
         Dim certificateView = DirectCast(_certificateControl, Control)
         certificateView.Dock = DockStyle.Fill
         Dim buttons As New FlowLayoutPanel With {.Dock = DockStyle.Top, .Height = 32}
