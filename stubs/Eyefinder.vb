@@ -9,8 +9,6 @@ Namespace TD.Eyefinder
     Public Enum HeaderStyle
         ''' <summary>A white-to-silver gradient.</summary>
         Silver = 0
-        ''' <summary>A white-to-light-steel-blue gradient.</summary>
-        Blue = 1
     End Enum
 
     ''' <summary>
@@ -65,8 +63,7 @@ Namespace TD.Eyefinder
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
             Dim bounds As Rectangle = Me.ClientRectangle
             If bounds.Width > 0 AndAlso bounds.Height > 0 Then
-                Dim lower As Color = If(_headerStyle = HeaderStyle.Blue, Color.LightSteelBlue, Color.Silver)
-                Using brush As New LinearGradientBrush(bounds, Me.BackColor, lower, LinearGradientMode.Vertical)
+                Using brush As New LinearGradientBrush(bounds, Me.BackColor, Color.Silver, LinearGradientMode.Vertical)
                     e.Graphics.FillRectangle(brush, bounds)
                 End Using
                 Dim textBounds As New Rectangle(bounds.X + TextIndent, bounds.Y, bounds.Width - TextIndent, bounds.Height)
