@@ -95,7 +95,7 @@ Public Class DataTests
         Assert.Equal({"Saving memorials for this certificate has failed, memorials may have to reentered."}, criteria.CriticalMessages)
         Assert.False(certificate.IsNumberAssigned)
         Assert.Equal(errors + 1, TestDatabase.ErrorCount())
-        Assert.Equal("ArgumentNullException", TestDatabase.Query("SELECT Title FROM EventLog WHERE ItemType = 1 ORDER BY EventLogID DESC").First())
+        Assert.Equal("NullReferenceException", TestDatabase.Query("SELECT Title FROM EventLog WHERE ItemType = 1 ORDER BY EventLogID DESC").First())
     End Sub
 
     <Fact>

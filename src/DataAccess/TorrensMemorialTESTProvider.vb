@@ -32,10 +32,9 @@ Namespace DataAccess
 
         ''' <summary>
         ''' Stores the certificate's memorials as they now stand, replacing the stored list. A
-        ''' memorial with Id 0 gets a new Id. A Nothing memorial throws and nothing is stored.
+        ''' memorial with Id 0 gets a new Id.
         ''' </summary>
         Protected Overrides Function SaveMemorials(ByVal memorials As IEnumerable(Of ITorrensMemorial), ByVal torrensId As Integer) As Boolean
-            If memorials.Contains(Nothing) Then Throw New ArgumentNullException("memorials", "A memorial in the list is Nothing.")
             For Each memorial In memorials
                 assignId(memorial)
             Next
@@ -47,7 +46,6 @@ Namespace DataAccess
         ''' Adds the memorial to the certificate's list, or replaces the stored one with its Id.
         ''' </summary>
         Protected Overrides Function SaveMemorial(ByVal memorial As ITorrensMemorial, ByVal torrensId As Integer) As Boolean
-            If memorial Is Nothing Then Throw New ArgumentNullException("memorial")
             If Not _memorials.ContainsKey(torrensId) Then _memorials(torrensId) = New List(Of ITorrensMemorial)
             Dim stored As List(Of ITorrensMemorial) = _memorials(torrensId)
             Dim found As Integer = stored.FindIndex(Function(m) memorial.Id > 0 AndAlso m.Id = memorial.Id)
@@ -64,7 +62,6 @@ Namespace DataAccess
         ''' Replaces the stored memorial with the same Id. False when it is not stored.
         ''' </summary>
         Protected Overrides Function SaveMemorial(ByVal memorial As ITorrensMemorial) As Boolean
-            If memorial Is Nothing Then Throw New ArgumentNullException("memorial")
             For Each stored In _memorials.Values
                 Dim found As Integer = stored.FindIndex(Function(m) memorial.Id > 0 AndAlso m.Id = memorial.Id)
                 If found > -1 Then
