@@ -59,11 +59,9 @@ Namespace DataAccess
         End Function
 
         ''' <summary>
-        ''' Stores the certificate's transfers as they now stand, replacing those stored for it. A
-        ''' Nothing transfer throws and nothing is stored.
+        ''' Stores the certificate's transfers as they now stand, replacing those stored for it.
         ''' </summary>
         Protected Overrides Function SaveTransfers(ByVal transfers As IEnumerable(Of ITorrensTransfer), ByVal torrensId As Integer) As Boolean
-            If transfers.Contains(Nothing) Then Throw New ArgumentNullException("transfers", "A transfer in the list is Nothing.")
             _transfers.RemoveAll(Function(t) t.CertificateId = torrensId)
             For Each transfer In transfers
                 SaveTransfer(transfer, torrensId)
@@ -75,7 +73,6 @@ Namespace DataAccess
         ''' Stores the transfer under the certificate Id.
         ''' </summary>
         Protected Overrides Function SaveTransfer(ByVal transfer As ITorrensTransfer, ByVal torrensId As Integer) As Boolean
-            If transfer Is Nothing Then Throw New ArgumentNullException("transfer")
             transfer.CertificateId = torrensId
             Return SaveTransfer(transfer)
         End Function
@@ -84,7 +81,6 @@ Namespace DataAccess
         ''' Replaces the stored transfer with the same Id, or adds it; a transfer with Id 0 gets a new Id.
         ''' </summary>
         Protected Overrides Function SaveTransfer(ByVal transfer As ITorrensTransfer) As Boolean
-            If transfer Is Nothing Then Throw New ArgumentNullException("transfer")
             If transfer.Id = 0 Then
                 _newKey += 1
                 transfer.Id = _newKey
