@@ -7,7 +7,6 @@ Public Class AControl
     Inherits UserControl
 
     Private _criticals As New List(Of String)
-    Private _warnings As New List(Of String)
 
     ''' <summary>
     ''' Raised by ValidateWarnings with the messages collected since the last call.
@@ -31,9 +30,8 @@ Public Class AControl
     ''' Raises InternalValidationError when messages were collected, then starts afresh.
     ''' </summary>
     Protected Sub ValidateWarnings()
-        If _criticals.Count > 0 OrElse _warnings.Count > 0 Then
-            RaiseEvent InternalValidationError(Me, New ValidationErrorEventArgs(_warnings, _criticals))
-            _warnings = New List(Of String)
+        If _criticals.Count > 0 Then
+            RaiseEvent InternalValidationError(Me, New ValidationErrorEventArgs(New List(Of String), _criticals))
             _criticals = New List(Of String)
         End If
     End Sub

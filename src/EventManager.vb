@@ -16,11 +16,18 @@ Public Class EventManager
     Public Shared Property CurrentUser As IUser
 
     Public Shared Sub LogChange(ByVal certificate As ITorrensCertificate, ByVal title As String, ByVal details As String)
-        Repository.Events.AddEntry(New TorrensLogEntry(title, details, certificate.Id, CurrentUser, TypeDefinition.EventLogType.Information))
+        Log(title, details, certificate.Id, TypeDefinition.EventLogType.Information)
     End Sub
 
     Public Shared Sub LogChange(ByVal certificate As ITorrensCertificate, ByVal change As TypeDefinition.TorrensChangeType)
         LogChange(certificate, change.ToString(), "Torrens certificate " & certificate.Number & " was " & change.ToString().ToLower() & ".")
+    End Sub
+
+    ''' <summary>
+    ''' Writes an entry of the signed-in user to the event log.
+    ''' </summary>
+    Friend Shared Sub Log(ByVal title As String, ByVal details As String, ByVal itemId As Integer, ByVal type As TypeDefinition.EventLogType)
+        Repository.Events.AddEntry(New TorrensLogEntry(title, details, itemId, CurrentUser, type))
     End Sub
 
     Friend Shared Sub RaiseApplicationError(ByVal e As TorrensApplicationErrorEventArgs)

@@ -22,7 +22,7 @@ Public Class TorrensApplicationException
     Public Shared Sub Handle(ByVal ex As Exception, ByVal displayMessage As Boolean)
         Dim torrensException = TryCast(ex, TorrensApplicationException)
         If torrensException Is Nothing Then torrensException = New TorrensApplicationException(ex.Message)
-        Repository.Events.AddEntry(New TorrensLogEntry(ex.GetType().Name, ex.ToString(), 0, EventManager.CurrentUser, TypeDefinition.EventLogType.Error))
+        EventManager.Log(ex.GetType().Name, ex.ToString(), 0, TypeDefinition.EventLogType.Error)
         EventManager.RaiseApplicationError(New TorrensApplicationErrorEventArgs(torrensException, displayMessage))
     End Sub
 
