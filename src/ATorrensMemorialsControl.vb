@@ -91,7 +91,7 @@ Public Class ATorrensMemorialsControl : Inherits AControl : Implements ITorrensM
             SortMemorials()
 
         End If
-        MemorialsBindingSource.Clear()
+        MemorialsBindingSource.DataSource = Nothing
         MemorialsBindingSource.DataSource = _memorials
         LoadMemorials(0)
         ' Column 5 holds Notes, so its header comes from the options and not from the designer.

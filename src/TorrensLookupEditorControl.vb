@@ -88,9 +88,7 @@ Public Class TorrensLookupEditorControl
 
             Repository.Validation.ChangeValidatorEntry(validation)
 
-            ' The event carries 0 rather than the disabled entry's value, so handlers learn only
-            ' the category.
-            RaiseEvent DisableValidator(Me, New Domain.ValidatorEventArgs(0, _type))
+            RaiseEvent DisableValidator(Me, New Domain.ValidatorEventArgs(lvwLookupValues.SelectedItems(0).Tag, _type))
         End If
 
     End Sub

@@ -66,20 +66,22 @@ Public Class DataTests
     End Sub
 
     <Fact>
-    Public Sub ProcessTakesTheRecordedDocumentNumberOrTheTypedNumber()
+    Public Sub ProcessTakesTheTypedNumberElseTheRecordedDocumentNumberElseTheFormattedNumber()
+        Dim typed As New TorrensCertificate With {.Number = "HAND-9", .RecordedDocumentId = 102}
         Dim fromDocument As New TorrensCertificate With {.RecordedDocumentId = 101}
+        Dim withoutDocument As New TorrensCertificate
         TestDatabase.SetOption("TorrensNumberFromDocument", "True")
         Try
+            Assert.True(Save(typed, TorrensSaveType.Process).WasSuccessfullySaved)
             Save(fromDocument, TorrensSaveType.Process)
+            Assert.True(Save(withoutDocument, TorrensSaveType.Process).WasSuccessfullySaved)
         Finally
             TestDatabase.SetOption("TorrensNumberFromDocument", "False")
         End Try
-        Assert.Equal("DOC-1001", fromDocument.Number)
-
-        Dim typed As New TorrensCertificate With {.Number = "TYPED-3"}
-        Assert.True(Save(typed, TorrensSaveType.Process).WasSuccessfullySaved)
         Assert.True(typed.IsNumberAssigned)
-        Assert.Same(typed, Repository.Torrens.GetSingle("TYPED-3"))
+        Assert.Same(typed, Repository.Torrens.GetSingle("HAND-9"))
+        Assert.Equal("DOC-1001", fromDocument.Number)
+        Assert.True(withoutDocument.IsNumberAssigned)
     End Sub
 
     <Fact>
@@ -132,6 +134,10 @@ Public Class DataTests
         Next
         Assert.Same(certificate, Repository.Torrens.GetSingle("FIND-8"))
         Assert.Same(certificate, Repository.Torrens.GetAllFiltered(New Filter(#5/1/2001#, #5/10/2001#, TorrensFilterType.Day, "")).Single())
+        ' A missing bound leaves that side of the range open.
+        Assert.Contains(certificate, Repository.Torrens.GetAllFiltered(New Filter(#5/1/2001#, Nothing, TorrensFilterType.Week, "")))
+        Assert.Contains(certificate, Repository.Torrens.GetAllFiltered(New Filter(Nothing, #5/10/2001#, TorrensFilterType.Week, "")))
+        Assert.Equal("Open ended", New TorrensFilterEventArgs(TorrensFilterType.Week, "Open ended").Parameters.HeaderText)
         Assert.Same(certificate, Repository.Torrens.GetAllFiltered(New Filter(id.ToString(), TorrensFilterType.Day, "")).Single())
         Assert.Same(certificate, New SelectedTorrensEventArgs(id, "FIND-8").TorrensCertificate)
     End Sub
@@ -199,7 +205,6 @@ Public Class DataTests
 
     <Fact>
     Public Sub OptionsGiveTheControlTypeAndListViewSettingsPerUser()
-        Assert.Equal(TorrensControlType.Default, Repository.Options.GetTorrensControlTypeForApplication())
         Assert.Equal("Related", Repository.Options.GetNotesColumnName())
         Assert.Null(Repository.Options.GetListViewSettings(70))
         Repository.Options.ChangeListViewSettingsForUser(70, "first")

@@ -34,7 +34,7 @@ Public Class LookupScreenTests
         Dim raised As New List(Of String)
         AddHandler editor.AddValidator, Sub(s, e) raised.Add("add " & e.ValidatorId)
         AddHandler editor.EditValidator, Sub(s, e) raised.Add("edit " & e.ValidatorId)
-        AddHandler editor.DisableValidator, Sub(s, e) raised.Add("disable " & e.Type.ToString())
+        AddHandler editor.DisableValidator, Sub(s, e) raised.Add("disable " & e.ValidatorId & " " & e.Type.ToString())
 
         editor.LoadLookupValue(ValidationType.Consideration)
         Dim disabledItem = editor.lvwLookupValues.Items.Cast(Of ListViewItem).Single(Function(i) CInt(i.Tag) = disabledId)
@@ -51,7 +51,7 @@ Public Class LookupScreenTests
         editor.btnEdit.PerformClick()
         ' Certificate type 1 is used by a stored certificate, so Disable asks nothing.
         editor.btnDisable.PerformClick()
-        Assert.Equal({"add 0", "edit 1", "disable Certificate"}, raised)
+        Assert.Equal({"add 0", "edit 1", "disable 1 Certificate"}, raised)
         Assert.False(Repository.Validation.GetSingleValidation(ValidationType.Certificate, 1, False).IsActive)
         Dim restored = Repository.Validation.GetSingleValidation(ValidationType.Certificate, 1, False)
         restored.IsActive = True

@@ -171,13 +171,12 @@ Namespace DataAccess
         End Function
 
         ''' <summary>
-        ''' If any owner has this certificate id, the first owner in the whole list is returned.
-        ''' Otherwise a new blank owner is returned.
+        ''' The first owner with this certificate id; otherwise a new blank owner.
         ''' </summary>
         Private Function getOwner(ByVal id As Integer) As ITorrensOwner
             Dim result As List(Of ITorrensOwner) = Owners.FindAll(Function(o) o.TorrensCertificateId = id)
             If result.Count > 0 Then
-                Return Owners.Item(0)
+                Return result.Item(0)
             Else
                 Return New TorrensOwner
             End If

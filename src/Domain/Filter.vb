@@ -38,10 +38,10 @@ Public Class Filter
 
     Public Sub New(ByVal startDate As DateTime?, ByVal endDate As DateTime?, ByVal type As AutoTorrensModule.Domain.TypeDefinition.TorrensFilterType, ByVal headerText As String)
         'Add Date Range Parameters
-        _parameters.Add(TypeDefinition.ParameterType.StartDate, IIf(startDate.HasValue, startDate.Value, DateTime.MinValue))
+        _parameters.Add(TypeDefinition.ParameterType.StartDate, If(startDate.HasValue, startDate.Value, DateTime.MinValue))
         ' A missing start date becomes DateTime.MinValue and a missing end date becomes
         ' DateTime.MaxValue, so an omitted bound leaves that side of the range open.
-        _parameters.Add(TypeDefinition.ParameterType.EndDate, IIf(endDate.HasValue, endDate.Value, DateTime.MaxValue))
+        _parameters.Add(TypeDefinition.ParameterType.EndDate, If(endDate.HasValue, endDate.Value, DateTime.MaxValue))
         _torrensType = type
         _headerText = headerText
     End Sub

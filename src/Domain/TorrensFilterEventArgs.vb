@@ -19,11 +19,8 @@ Public Class TorrensFilterEventArgs
         Me.Parameters = parameters
     End Sub
 
-    ''' <summary>
-    ''' The filter built here always gets an empty description.
-    ''' </summary>
     Public Sub New(ByVal filterType As TorrensFilterType, ByVal filterDescText As String)
-        Me.Parameters = New Filter(filterType, String.Empty)
+        Me.Parameters = New Filter(filterType, filterDescText)
     End Sub
 
 #End Region ' Construction
