@@ -139,6 +139,10 @@ Public Class ExampleForm
         End Using
     End Sub
 
+    Private Sub Lookups_Disable(sender As Object, e As ValidatorEventArgs) Handles _lookups.DisableValidator
+        _lookups.LoadLookupValue(e.Type)
+    End Sub
+
     Protected Overrides Sub OnFormClosing(e As FormClosingEventArgs)
         _memorials.Closing()
         MyBase.OnFormClosing(e)

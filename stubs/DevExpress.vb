@@ -74,42 +74,24 @@ Namespace DevExpress.XtraEditors.Controls
     ''' </summary>
     Public Class EditorButton
 
-        Private _caption As String = String.Empty
         Private _enabled As Boolean = True
 
         ''' <summary>
-        ''' Raised when <see cref="Caption"/> or <see cref="Enabled"/> changes.
+        ''' Raised when <see cref="Enabled"/> changes.
         ''' </summary>
         Public Event Changed As EventHandler
-
-        ''' <summary>
-        ''' Creates a button with no caption.
-        ''' </summary>
-        Public Sub New()
-        End Sub
 
         ''' <summary>
         ''' Creates a button showing <paramref name="caption"/>.
         ''' </summary>
         Public Sub New(caption As String)
-            _caption = If(caption, String.Empty)
+            Me.Caption = If(caption, String.Empty)
         End Sub
 
         ''' <summary>
         ''' The text shown on the button.
         ''' </summary>
-        Public Property Caption As String
-            Get
-                Return _caption
-            End Get
-            Set(value As String)
-                value = If(value, String.Empty)
-                If value <> _caption Then
-                    _caption = value
-                    RaiseEvent Changed(Me, EventArgs.Empty)
-                End If
-            End Set
-        End Property
+        Public ReadOnly Property Caption As String
 
         ''' <summary>
         ''' Whether the button can be clicked.
@@ -134,14 +116,13 @@ Namespace DevExpress.XtraEditors.Controls
     End Class
 
     ''' <summary>
-    ''' The ordered side buttons of an editor. It reports additions, removals and changes to
-    ''' its buttons.
+    ''' The ordered side buttons of an editor. It reports additions and changes to its buttons.
     ''' </summary>
     Public Class EditorButtonCollection
         Inherits Collection(Of EditorButton)
 
         ''' <summary>
-        ''' Raised when a button is added, removed or replaced.
+        ''' Raised when a button is added.
         ''' </summary>
         Public Event CollectionChanged As EventHandler
 
@@ -154,28 +135,6 @@ Namespace DevExpress.XtraEditors.Controls
             If item Is Nothing Then Throw New ArgumentNullException(NameOf(item))
             MyBase.InsertItem(index, item)
             AddHandler item.Changed, AddressOf OnButtonChanged
-            RaiseEvent CollectionChanged(Me, EventArgs.Empty)
-        End Sub
-
-        Protected Overrides Sub SetItem(index As Integer, item As EditorButton)
-            If item Is Nothing Then Throw New ArgumentNullException(NameOf(item))
-            RemoveHandler Me(index).Changed, AddressOf OnButtonChanged
-            MyBase.SetItem(index, item)
-            AddHandler item.Changed, AddressOf OnButtonChanged
-            RaiseEvent CollectionChanged(Me, EventArgs.Empty)
-        End Sub
-
-        Protected Overrides Sub RemoveItem(index As Integer)
-            RemoveHandler Me(index).Changed, AddressOf OnButtonChanged
-            MyBase.RemoveItem(index)
-            RaiseEvent CollectionChanged(Me, EventArgs.Empty)
-        End Sub
-
-        Protected Overrides Sub ClearItems()
-            For Each button As EditorButton In Items
-                RemoveHandler button.Changed, AddressOf OnButtonChanged
-            Next
-            MyBase.ClearItems()
             RaiseEvent CollectionChanged(Me, EventArgs.Empty)
         End Sub
 

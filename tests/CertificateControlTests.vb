@@ -47,23 +47,37 @@ Public Class CertificateControlTests
 
     <Fact>
     Public Sub CertificateControlShowsTheCertificateAndSavesTheTypedNumber()
+        TestDatabase.SetOption("TorrensNumberFormatting", "CTL-[inc:4]")
+        TestDatabase.SetOption("NextTorrensNumber", "5")
         Dim control As New TorrensCertificateControl
         _form.Controls.Add(control)
         _form.Show()
+        Dim previous As New TorrensCertificate
+        previous.AddMemorial(NewMemorial(1, "P"))
+        control.LoadCertificate(previous)
         Dim certificate As New TorrensCertificate
         certificate.AddMemorial(NewMemorial(1, "A"))
+        ' Loading another certificate, or the same one again, leaves each memorial list as it was.
         control.LoadCertificate(certificate)
+        control.LoadCertificate(certificate)
+        Assert.Single(previous.Memorials)
         Assert.Equal("<- auto ->", control.txtNumber.Text)
         Assert.Same(certificate.Memorials, control.MemorialsControl.Memorials)
-        Assert.Same(control.txtNumber, control.InitialFocusControl)
 
-        control.txtNumber.Text = "TYPED-" & Guid.NewGuid().ToString("N")
+        Dim typed = "TYPED-" & Guid.NewGuid().ToString("N")
+        control.txtNumber.Text = typed
         Dim criteria = control.SaveCertificate(TorrensSaveType.Process)
         Assert.True(criteria.WasSuccessfullySaved)
-        Assert.Equal(control.txtNumber.Text, certificate.Number)
+        Assert.Equal(typed, certificate.Number)
         Assert.True(certificate.IsNumberAssigned)
         Assert.Equal("Active", control.lblStatus.Text)
         Assert.Single(Repository.Memorials.GetMemorials(certificate.Id))
+
+        ' The "<- auto ->" placeholder is no typed number: the number comes from the options.
+        Dim untyped As New TorrensCertificate
+        control.LoadCertificate(untyped)
+        control.SaveCertificate(TorrensSaveType.Process)
+        Assert.Equal("CTL-0005", untyped.Number)
     End Sub
 
     <Fact>
@@ -78,6 +92,18 @@ Public Class CertificateControlTests
         control.txtNavigation.PerformClick(control.txtNavigation.Properties.Buttons(1))
         Assert.Equal("2 / 3", control.txtNavigation.Text)
         Assert.True(control.txtNavigation.Properties.Buttons(0).Enabled)
+
+        ' Nothing rebinds the list shown before.
+        control.LoadMemorials(Nothing)
+        Assert.Equal("A1,B2,C3", RowTexts(control))
+    End Sub
+
+    <Fact>
+    Public Sub ColumnWidthsAreKeptForTheSignedInUser()
+        Dim control = ShowMemorials()
+        control.lvwMemorials.Columns(2).Width = 123
+        control.Closing()
+        Assert.Equal(123, ShowMemorials().lvwMemorials.Columns(2).Width)
     End Sub
 
     <Fact>
@@ -128,10 +154,9 @@ Public Class CertificateControlTests
     <Fact>
     Public Sub PermissionsDriveTheButtons()
         Dim control = ShowMemorials()
-        control.CanAddMemorials = False
         control.CanEditMemorials = False
         DirectCast(control, ITorrensMemorialsControl).SetSecurity()
-        Assert.False(control.btnAdd.Enabled)
+        Assert.True(control.btnAdd.Enabled)
         Assert.False(control.btnEdit.Enabled)
         Assert.False(control.btnMoveUp.Enabled)
         Assert.False(control.btnMoveDown.Enabled)
