@@ -109,11 +109,12 @@ Namespace DataAccess
             ElseIf criteria.TorrensCertificate.Id <= 0 AndAlso found = -1 Then
                 ' Add to the master list
                 _newKey = New Random().Next
-                ' A key that is already taken is moved up by one, e.g. 57 becomes 58.
+                ' A key that is already taken is moved up by one until it is free, e.g. 57 becomes 58.
                 Dim temp As ITorrensCertificate = CreatedTorrens.Find(Function(t) t.Id = _newKey)
-                If Not temp Is Nothing Then
+                While Not temp Is Nothing
                     _newKey += 1
-                End If
+                    temp = CreatedTorrens.Find(Function(t) t.Id = _newKey)
+                End While
                 ' The key is written onto the caller's own certificate object before it is stored,
                 ' so the caller sees the new Id.
                 criteria.TorrensCertificate.Id = _newKey

@@ -71,8 +71,11 @@ Namespace DataAccess
                     ' Add to the master list
                     newId = New Random().Next(100, 10000)
                     ' Next(100, 10000) gives 100 to 9999 because the upper bound is exclusive,
-                    ' which stays clear of the seeded Ids 1 to 12. The Id is set on the caller's
-                    ' object.
+                    ' which stays clear of the seeded Ids 1 to 12. An Id that is already taken is
+                    ' moved up by one until it is free. The Id is set on the caller's object.
+                    While Documents.Exists(Function(t) t.Id = newId)
+                        newId += 1
+                    End While
                     document.Id = newId
                     Documents().Add(document)
                 Else

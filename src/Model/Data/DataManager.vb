@@ -33,8 +33,9 @@ Namespace Model.Data
         End Sub
 
         Public Function GetConnectionInfo() As String
-            Dim c As New TorrensEntities(_connectionString)
-            Return c.Connection.ConnectionString
+            Using c As New TorrensEntities(_connectionString)
+                Return c.Connection.ConnectionString
+            End Using
         End Function
 
         ''' <summary>
