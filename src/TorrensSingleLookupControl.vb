@@ -62,10 +62,10 @@ Public Class TorrensSingleLookupControl
         InitializeComponent()
         ' Base-class validation errors are passed on through InvalidEntryError, which the
         ' interface exposes.
-        AddHandler InternalValidationError, AddressOf forwardValidtionErrors
+        AddHandler InternalValidationError, AddressOf forwardValidationErrors
     End Sub
 
-    Private Sub forwardValidtionErrors(ByVal sender As Object, ByVal e As ValidationErrorEventArgs)
+    Private Sub forwardValidationErrors(ByVal sender As Object, ByVal e As ValidationErrorEventArgs)
         RaiseEvent InvalidEntryError(sender, e)
     End Sub
 

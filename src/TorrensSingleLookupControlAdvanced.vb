@@ -60,10 +60,10 @@ Public Class TorrensSingleLookupControlAdvanced
     Public Sub New()
         MyBase.New()
         InitializeComponent()
-        AddHandler InternalValidationError, AddressOf forwardValidtionErrors
+        AddHandler InternalValidationError, AddressOf forwardValidationErrors
     End Sub
 
-    Private Sub forwardValidtionErrors(ByVal sender As Object, ByVal e As ValidationErrorEventArgs)
+    Private Sub forwardValidationErrors(ByVal sender As Object, ByVal e As ValidationErrorEventArgs)
         RaiseEvent InvalidEntryError(sender, e)
     End Sub
 
@@ -78,7 +78,7 @@ Public Class TorrensSingleLookupControlAdvanced
 
     End Sub
 
-    Private Sub cboOptions_SelectedValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboOptions.SelectedIndexChanged
+    Private Sub cboOptions_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboOptions.SelectedIndexChanged
         Dim cbo As ComboBox = CType(sender, ComboBox)
 
         ' SelectedIndex is -1 when nothing is selected, so there is no item to read.

@@ -14,7 +14,7 @@ Namespace DataAccess
         ''' </summary>
         Private Shared _newKey As Integer = 0
         ' Stores the Torrens in the created state
-        Private Shared _CreatedTorrens As List(Of ITorrensCertificate) = Nothing
+        Private Shared _createdTorrens As List(Of ITorrensCertificate) = Nothing
 
         Private Shared _owners As List(Of ITorrensOwner) = Nothing
 
@@ -151,16 +151,16 @@ Namespace DataAccess
         ''' to that moment. The list is shared by all instances.
         ''' </summary>
         Private Function CreatedTorrens() As List(Of ITorrensCertificate)
-            If _CreatedTorrens Is Nothing Then
-                _CreatedTorrens = New List(Of ITorrensCertificate)
-                _CreatedTorrens.Add(New TorrensCertificate(1, 1, "RT123409R", DateTime.Now.AddDays(-1), 1, "Mortgage", 100000.99D, New TorrensLegal("Legal description"),
+            If _createdTorrens Is Nothing Then
+                _createdTorrens = New List(Of ITorrensCertificate)
+                _createdTorrens.Add(New TorrensCertificate(1, 1, "RT123409R", DateTime.Now.AddDays(-1), 1, "Mortgage", 100000.99D, New TorrensLegal("Legal description"),
                                                            status:=TorrensStatusType.Active, linkedCertificates:="001", units:="1", notesType:="2",
                                                            notesText:="notes",
                                                            referenceNumber:="refNumber",
                                                            associated:=True) With {
                                     .Owner = getOwner(.Id)
                                     })
-                _CreatedTorrens.Add(New TorrensCertificate(2, 2, "UYIWE98MN", DateTime.Now.AddDays(-2), 1, "Mortgage", 100000.99D, New TorrensLegal("Legal description"),
+                _createdTorrens.Add(New TorrensCertificate(2, 2, "UYIWE98MN", DateTime.Now.AddDays(-2), 1, "Mortgage", 100000.99D, New TorrensLegal("Legal description"),
                                                            status:=TorrensStatusType.Active, linkedCertificates:="001", units:="1", notesType:="2",
                                                            notesText:="notes",
                                                            referenceNumber:="refNumber",
@@ -168,7 +168,7 @@ Namespace DataAccess
                                     .Owner = getOwner(.Id)
                                     })
             End If
-            Return _CreatedTorrens
+            Return _createdTorrens
         End Function
 
         ''' <summary>

@@ -60,7 +60,7 @@ Public Class TorrensFormattedNumberGenerator
             ' Built from the values cached in the constructor, while GetNumber rereads the
             ' options. The two can differ if the options change, and time tags use the moment of
             ' each call.
-            Return getrealTimeExampleNumber()
+            Return getRealTimeExampleNumber()
         End Get
     End Property
 
@@ -130,7 +130,7 @@ Public Class TorrensFormattedNumberGenerator
     End Function
 
 
-    Private Function getrealTimeExampleNumber() As String
+    Private Function getRealTimeExampleNumber() As String
         Return FormatTorrensNumber(_nextNumber, _numberFormatting)
     End Function
 
@@ -208,7 +208,7 @@ Public Class TorrensFormattedNumberGenerator
 
         Dim result As String = source
 
-        For Each entry As match In regExp.Matches(source)
+        For Each entry As Match In regExp.Matches(source)
 
             ' If a digit was found in the entry value we'll use that for the regularExpression
             Dim entryVal As String = entry.Value

@@ -13,7 +13,7 @@ Public Class State
     Private _entry As String = String.Empty
     Private _code As Integer = 0
 
-    Public Sub New(ByVal stateId As Integer, ByVal abbreviation As String, ByVal name As String, ByVal entry As String, ByVal code As integer)
+    Public Sub New(ByVal stateId As Integer, ByVal abbreviation As String, ByVal name As String, ByVal entry As String, ByVal code As Integer)
         _stateID = stateId
         _abbreviation = abbreviation
         _name = name

@@ -52,13 +52,13 @@ Namespace Model.Data
             ' Uses Windows authentication, so the string carries no user name or password.
             sqlStringBuilder.IntegratedSecurity = True
             sqlStringBuilder.ApplicationName = "Document Pro Titles"
-            Dim sqlConnenctionString = sqlStringBuilder.ToString
+            Dim sqlConnectionString = sqlStringBuilder.ToString
 
-            Dim stringBulder As New EntityConnectionStringBuilder
-            stringBulder.Provider = "System.Data.SqlClient"
-            stringBulder.ProviderConnectionString = sqlConnenctionString
-            stringBulder.Metadata = "res://*/DataAccess.TorrensModel.csdl|res://*/DataAccess.TorrensModel.ssdl|res://*/DataAccess.TorrensModel.msl"
-            getConnectionString = stringBulder.ToString
+            Dim entityStringBuilder As New EntityConnectionStringBuilder
+            entityStringBuilder.Provider = "System.Data.SqlClient"
+            entityStringBuilder.ProviderConnectionString = sqlConnectionString
+            entityStringBuilder.Metadata = "res://*/DataAccess.TorrensModel.csdl|res://*/DataAccess.TorrensModel.ssdl|res://*/DataAccess.TorrensModel.msl"
+            getConnectionString = entityStringBuilder.ToString
         End Function
 
     End Module
