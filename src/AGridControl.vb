@@ -58,7 +58,7 @@ Public Class AGridControl
         Dim optionsLayout As OptionsLayoutGrid = GetDefaultGridOptions()
         Using stream As New System.IO.MemoryStream
             Using reader As New StreamReader(stream)
-                CType(_mainGrid, DevExpress.XtraGrid.Views.Base.BaseView).SaveLayoutToStream(stream, optionsLayout)
+                _mainGrid.SaveLayoutToStream(stream, optionsLayout)
                 ' Rewind so the reader starts at the written XML. Without it, the text read would
                 ' be empty.
                 stream.Position = 0
@@ -82,7 +82,7 @@ Public Class AGridControl
                 writer.Flush()
                 stream.Position = 0
                 'Ok... tell the grid to load from this stream
-                CType(_mainGrid, DevExpress.XtraGrid.Views.Base.BaseView).RestoreLayoutFromStream(stream)
+                _mainGrid.RestoreLayoutFromStream(stream)
 
                 'clear any filters that might be on from last time
                 _mainGrid.ClearColumnsFilter()

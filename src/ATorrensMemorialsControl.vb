@@ -432,7 +432,6 @@ Public Class ATorrensMemorialsControl : Inherits AControl : Implements ITorrensM
         If _listView IsNot Nothing AndAlso _listView.SelectedItems.Count > 0 Then
 
             Dim selectedMemo As ITorrensMemorial = DirectCast(_listView.SelectedItems(0).Tag, ITorrensMemorial)
-            Dim sortOrder As Integer = 0
             Dim previousIndex As Integer = 0
             ' nextIndex stays one ahead of the current row, and previousIndex trails at the last
             ' row that was not selected.
@@ -469,7 +468,6 @@ Public Class ATorrensMemorialsControl : Inherits AControl : Implements ITorrensM
 
                 Else
                     ' Save current index and increment previous and next index
-                    sortOrder = _memorials(itemIndex).SortOrder
                     previousIndex = itemIndex
                     nextIndex += 1
                 End If

@@ -70,11 +70,8 @@ Public Class TorrensSingleLookupControlAdvanced
     Private Sub TorrensSingleLookupControlAdvanced_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
         ' LoadValidator must run before the control loads, and it must load a CertificateType. If
         ' nothing is loaded, reading ReportDefinitionId throws.
-        Dim val As CertificateType = CType(_validator, CertificateType)
-        Dim defaultset As Integer = val.ReportDefinitionId
-
         ' The combo opens with the entry's current report definition selected.
-        loadComboBoxWithItems(cboOptions, ReportBindingSource, TypeDefinition.ValidationType.Report, defaultset)
+        loadComboBoxWithItems(cboOptions, ReportBindingSource, TypeDefinition.ValidationType.Report, CType(_validator, CertificateType).ReportDefinitionId)
 
     End Sub
 
@@ -83,11 +80,10 @@ Public Class TorrensSingleLookupControlAdvanced
 
         ' SelectedIndex is -1 when nothing is selected, so there is no item to read.
         If cbo.SelectedIndex > -1 Then
-            Dim val As IValidator = CType(cbo.Items(cbo.SelectedIndex), IValidator)
-            Dim cert As CertificateType = CType(_validator, CertificateType)
+            Dim report As IValidator = CType(cbo.Items(cbo.SelectedIndex), IValidator)
 
             ' The choice goes straight onto the held entry. Saving does not read the combo again.
-            cert.ReportDefinitionId = val.Value
+            CType(_validator, CertificateType).ReportDefinitionId = report.Value
         End If
     End Sub
 End Class

@@ -7,8 +7,7 @@ Namespace DataAccess
         Public Overrides Function RetrieveReport(certificateType As Integer) As Integer
             Dim validator As IValidator = Repository.Validation.GetSingleValidation(ValidationType.Certificate, certificateType, False)
             ' The validator found must be a CertificateType, or the cast throws.
-            Dim c As AutoTorrensModule.Domain.CertificateType = CType(validator, AutoTorrensModule.Domain.CertificateType)
-            Return c.ReportDefinitionId
+            Return CType(validator, CertificateType).ReportDefinitionId
         End Function
 
         ''' <summary>

@@ -100,7 +100,6 @@ Namespace DataAccess
         ''' throws. When nothing is thrown, the result is always True.
         ''' </summary>
         Protected Overrides Function SaveTorrensCertificate(ByVal criteria As CertificateStorageCriteria) As Boolean
-            Dim complete As Boolean = False
             ' Does the Torrens exist?
             Dim found As Integer = CreatedTorrens.FindIndex(Function(t) t.Id = criteria.TorrensCertificate.Id)
             If criteria.TorrensCertificate.Id > 0 AndAlso found > -1 Then

@@ -60,8 +60,8 @@ Namespace DataAccess
         ''' combination throws.
         ''' </summary>
         Public Function SaveDocument(ByVal document As ITorrensDocument) As Boolean
-            Dim found As Integer = New Integer
-            Dim newId As Integer = New Integer
+            Dim found As Integer
+            Dim newId As Integer
             If Not document Is Nothing Then
                 found = Documents.FindIndex(Function(t) t.Id = document.Id)
                 If document.Id > 0 AndAlso found > -1 Then
@@ -121,7 +121,7 @@ Namespace DataAccess
         ''' the joined tables, and the rest from Documents.*.
         ''' </summary>
         Private Function getDocumentFromReader(ByVal reader As IDataReader) As ITorrensDocument
-            Dim result As ITorrensDocument = New TorrensDocument(GetInt(reader, reader.GetOrdinal("DocId")), _
+            Return New TorrensDocument(GetInt(reader, reader.GetOrdinal("DocId")), _
                                        GetString(reader, reader.GetOrdinal("DocNumber")), _
                                        GetDate(reader, reader.GetOrdinal("RecordDateTime")), _
                                        GetDate(reader, reader.GetOrdinal("DocumentDate")), _
@@ -129,7 +129,6 @@ Namespace DataAccess
                                        GetString(reader, reader.GetOrdinal("Book")), _
                                        GetString(reader, reader.GetOrdinal("Page")), _
                                        GetNullableDecimal(reader, reader.GetOrdinal("Consideration")), GetString(reader, reader.GetOrdinal("VolCert")))
-            Return result
         End Function
 
 #End Region

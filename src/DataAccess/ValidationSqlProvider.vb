@@ -66,8 +66,7 @@ Namespace DataAccess
                                     New Parameter("@Name", DbType.String, validator.Name), New Parameter("@IsActive", DbType.Boolean, validator.IsActive),
                                     New Parameter("@ReportDefinitionID", DbType.Int32, CType(validator, CertificateType).ReportDefinitionId))
                 Case ValidationType.State
-                    Dim state As State = CType(validator, State)
-                    ExecuteNonQuery("INSERT INTO States (Abbreviation, Name, Entry, Code) VALUES (@Abbreviation, @Name, @Entry, @Code)", stateParameters(state))
+                    ExecuteNonQuery("INSERT INTO States (Abbreviation, Name, Entry, Code) VALUES (@Abbreviation, @Name, @Entry, @Code)", stateParameters(CType(validator, State)))
                 Case Else
                     ExecuteNonQuery("INSERT INTO " & tableName(type) & " (Name, IsActive) VALUES (@Name, @IsActive)",
                                     New Parameter("@Name", DbType.String, validator.Name), New Parameter("@IsActive", DbType.Boolean, validator.IsActive))

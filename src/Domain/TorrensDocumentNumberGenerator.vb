@@ -19,11 +19,9 @@ Public Class TorrensDocumentNumberGenerator
     Public Sub New(ByVal documentId As Integer)
         MyBase.New()
 
-        Dim document As ITorrensDocument
         ' The document number is read once here. Later changes to the document are not seen by
         ' GetNumber.
-        document = Repository.Documents.GetDocument(documentId)
-        _documentNumber = document.Number
+        _documentNumber = Repository.Documents.GetDocument(documentId).Number
 
     End Sub
 

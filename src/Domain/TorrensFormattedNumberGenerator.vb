@@ -136,13 +136,7 @@ Public Class TorrensFormattedNumberGenerator
 
     Private Function getRealTimeTorrensNumber() As String
 
-        Dim nextNumber As Integer
-        Dim formatting As String
-
-        nextNumber = getNextNumber()
-        formatting = getFormatForNumber()
-
-        Return FormatTorrensNumber(nextNumber, formatting)
+        Return FormatTorrensNumber(getNextNumber(), getFormatForNumber())
 
     End Function
 
@@ -195,7 +189,7 @@ Public Class TorrensFormattedNumberGenerator
     Public Function ReplaceTag(ByVal source As String, ByVal tag As String, ByVal value As String) As String
 
         ' Finds the digits after the colon in a matched tag, used as the zero-pad width.
-        Dim numberExpression As Text.RegularExpressions.Regex = New Regex(":(\d+)")
+        Dim numberExpression As New Regex(":(\d+)")
 
         ' Convert tag to just the value (ex. from [inc] to inc + to RegExp)
         Dim plainTag As String = tag.Replace("[", "")
@@ -204,7 +198,7 @@ Public Class TorrensFormattedNumberGenerator
         plainTag = plainTag.ToLower()
 
         ' Setup the RegEx function
-        Dim regExp As Text.RegularExpressions.Regex = New Regex("\[" + plainTag + "(:+\d+)?\]")
+        Dim regExp As New Regex("\[" + plainTag + "(:+\d+)?\]")
 
         Dim result As String = source
 
@@ -212,7 +206,6 @@ Public Class TorrensFormattedNumberGenerator
 
             ' If a digit was found in the entry value we'll use that for the regularExpression
             Dim entryVal As String = entry.Value
-            Dim matchedString As String = entryVal
             ' Val of an empty match gives 0, so a tag without a width is inserted unpadded.
             Dim length As Integer = Val(numberExpression.Match(entryVal).Groups(1).Value)
             Dim replaceValue As String
@@ -226,7 +219,7 @@ Public Class TorrensFormattedNumberGenerator
             End If
 
             ' Replace the value within the formatting string
-            result = result.Replace(matchedString, replaceValue)
+            result = result.Replace(entryVal, replaceValue)
 
         Next
 
