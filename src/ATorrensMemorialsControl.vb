@@ -141,7 +141,7 @@ Public Class ATorrensMemorialsControl : Inherits AControl : Implements ITorrensM
     End Sub
 
 
-#Region " Public Lier Controller Methods "
+#Region " Public Controller Methods "
     Public Function SaveMemorial(memorial As ITorrensMemorial) As System.Collections.Generic.IEnumerable(Of Domain.ITorrensMemorial) Implements ITorrensMemorialsControl.SaveMemorial
         ' Detect if we are saving a new memorial or editing an existing memorial
         If memorial.Id = 0 Then

@@ -8,14 +8,14 @@ Namespace Domain
 Public Class TorrensFormattedNumberGenerator
     Implements ITorrensNumberGenerator
 
-#Region " Constants "
+#Region " Attributes "
 
     Private _nextNumber As Integer
     Private _numberFormatting As String = String.Empty
     Private _formattedExample As String
     Private _realValue As String
 
-#End Region ' Constants
+#End Region ' Attributes
 
 #Region " Public Properties "
 

@@ -13,7 +13,7 @@ Namespace Domain
 Public Class TorrensLogEntry
     Implements ILogEntry
 
-#Region "Private Strucures and Functions"
+#Region "Private Structures and Functions"
     Private _details As String = String.Empty
     Private _entryDate As Date?
     Private _eventDate As Date?

@@ -22,9 +22,6 @@ Public Class State
     End Sub
 
     Public Sub New()
-
-        ' :EMPTY:
-
     End Sub
 
     Public Property Entry() As String

@@ -23,7 +23,6 @@ Public Class User
     End Sub
 
     Public Sub New()
-        ' :EMPTY:
     End Sub
 
 #End Region

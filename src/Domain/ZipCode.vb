@@ -57,7 +57,6 @@ Public Class ZipCode
     ''' is given, including Nothing.
     ''' </summary>
     Friend Sub New()
-        ' :EMPTY:
     End Sub
 
 #End Region ' Construction
