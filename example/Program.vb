@@ -99,7 +99,7 @@ Public Class ExampleForm
     ''' </summary>
     Private Sub Memorials_MemorialSelected(sender As Object, e As TorrensMemorialEventArgs) Handles _memorials.MemorialSelected
         If e.Memorial Is Nothing Then Return
-        Dim number = InputBox("Document number:", "Memorial", CType(e.Memorial, TorrensMemorial).DocumentNumber)
+        Dim number = InputBox("Document number:", "Memorial", e.Memorial.DocumentNumber)
         If number = String.Empty Then Return
         Dim document = Repository.Documents.GetDocument(number)
         If document.Id = 0 Then
