@@ -109,10 +109,8 @@ Namespace DataAccess
                 ' Add to the master list
                 _newKey = New Random().Next
                 ' A key that is already taken is moved up by one until it is free, e.g. 57 becomes 58.
-                Dim temp As ITorrensCertificate = CreatedTorrens.Find(Function(t) t.Id = _newKey)
-                While Not temp Is Nothing
+                While CreatedTorrens.Exists(Function(t) t.Id = _newKey)
                     _newKey += 1
-                    temp = CreatedTorrens.Find(Function(t) t.Id = _newKey)
                 End While
                 ' The key is written onto the caller's own certificate object before it is stored,
                 ' so the caller sees the new Id.
